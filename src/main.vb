@@ -98,8 +98,8 @@ Public Class main
     ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles MenuExit.Click
 
-        ' Application.Exit still closes the form, so main_FormClosed saves the entered values.
-        Application.Exit()
+        ' Closing the main form ends the program and raises FormClosed, so main_FormClosed saves the entered values.
+        Me.Close()
 
     End Sub
 
