@@ -27,7 +27,7 @@ Public Class JobTests
         Next
         File.WriteAllText(Path.Combine(Folder, "none.txt"), "no match here")
         File.WriteAllText(Path.Combine(Folder, "other.log"), Sample)
-        Return Directory.GetFiles(Folder).OrderBy(Function(f) f).ToArray()
+        Return Directory.GetFiles(Folder)
     End Function
 
     Private Function Fill(form As main, target As String, Optional replace As String = "") As main

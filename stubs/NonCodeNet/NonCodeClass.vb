@@ -17,7 +17,7 @@ Public Class NonCodeClass
     ''' </summary>
     Public Function GetCodeName(bytes() As Byte, flag As Boolean) As String
         Dim n As Integer = bytes.Length
-        If n >= 3 AndAlso bytes(0) = &HEF AndAlso bytes(1) = &HBB AndAlso bytes(2) = &HBF Then Return "UTF8"
+        If HasUtf8Bom(bytes) Then Return "UTF8"
         If n >= 2 AndAlso bytes(0) = &HFF AndAlso bytes(1) = &HFE Then Return "UNICODE"
 
         Dim hasNul As Boolean = False
@@ -55,6 +55,10 @@ Public Class NonCodeClass
         If FitsEUC(bytes) Then Return "EUC"
         If FitsSJIS(bytes) Then Return "SJIS"
         Return "BIN"
+    End Function
+
+    Private Shared Function HasUtf8Bom(bytes() As Byte) As Boolean
+        Return bytes.Length >= 3 AndAlso bytes(0) = &HEF AndAlso bytes(1) = &HBB AndAlso bytes(2) = &HBF
     End Function
 
     ' EUC-JP: A1-FE pairs, 8E with a half-width kana byte, 8F with an A1-FE pair.
@@ -122,7 +126,7 @@ Public Class NonCodeClass
 
     ''' <summary>A leading EF BB BF is dropped.</summary>
     Public Function UTF8_To_VbUnicode(bytes() As Byte) As String
-        If bytes.Length >= 3 AndAlso bytes(0) = &HEF AndAlso bytes(1) = &HBB AndAlso bytes(2) = &HBF Then
+        If HasUtf8Bom(bytes) Then
             Return UTF8.GetString(bytes, 3, bytes.Length - 3)
         End If
         Return UTF8.GetString(bytes)
