@@ -125,7 +125,7 @@ Public Class TextGrep
                 replaceString = True
                 ' Only files that contain the target are rewritten. uni_text is not updated,
                 ' so a later call still works on the text as first loaded.
-                saveText(uni_text.Replace(target, rep))
+                replaceString = saveText(uni_text.Replace(target, rep))
             End If
 
         Catch ex As Exception
@@ -183,6 +183,7 @@ Public Class TextGrep
             fs = File.Open(file_path, FileMode.Create, FileAccess.Write)
             writer = New BinaryWriter(fs)
             writer.Write(w_byte)
+            result = True
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical)

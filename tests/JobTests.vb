@@ -119,6 +119,15 @@ Public Class JobTests
         Next
         Assert.Equal(Samples.Length, form.Result.Items.Count)
         form.Dispose()
+
+        ' A file held open by another reader cannot be rewritten: the error is shown and it is not counted as replaced.
+        Dim held = Path.Combine(Folder, "sjis.txt")
+        Dim grep As New TextGrep(held)
+        Dim replaced = True
+        Using reader = File.Open(held, FileMode.Open, FileAccess.Read, FileShare.Read)
+            Assert.Equal(1, WithModals(Sub() replaced = grep.replaceString(NewWord, Word)))
+        End Using
+        Assert.False(replaced)
     End Sub
 
     <Fact>
