@@ -122,7 +122,6 @@ Public Class TextGrep
 
         Try
             If grepString(target) Then
-                replaceString = True
                 ' Only files that contain the target are rewritten. uni_text is not updated,
                 ' so a later call still works on the text as first loaded.
                 replaceString = saveText(uni_text.Replace(target, rep))
