@@ -57,7 +57,7 @@ Public Class main
         Catch ex As Exception
             ' If settings cannot be loaded, the application does not run; it shows a critical
             ' message and exits.
-            MsgBox(ex.Message + vbCrLf + "アプリケーションを終了します。", 16)
+            MsgBox(ex.Message + vbCrLf + "アプリケーションを終了します。", MsgBoxStyle.Critical)
             Application.Exit()
         End Try
 
@@ -198,7 +198,7 @@ Public Class main
             updateStatus("検索完了")
 
         Catch ex As Exception
-            MsgBox(ex.Message, 16)
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
             ' Files found before the failure stay listed.
             updateStatus("検索中止")
         Finally
@@ -224,7 +224,7 @@ Public Class main
 
             ' Only replace rejects an empty search string; search passes it through unchecked.
             If TextTarget.Text = "" Then
-                MsgBox("検索文字列は必ず入力してください。", 48)
+                MsgBox("検索文字列は必ず入力してください。", MsgBoxStyle.Exclamation)
                 updateStatus("検索文字列は必ず入力してください。")
                 Exit Sub
             End If
@@ -251,11 +251,11 @@ Public Class main
                 tmp = Nothing
             Next tmpText
 
-            MsgBox("置換完了", 64)
+            MsgBox("置換完了", MsgBoxStyle.Information)
             updateStatus("置換完了")
 
         Catch ex As Exception
-            MsgBox(ex.Message, 16)
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
             ' Replacements made before the failure are not undone here, and their lines stay in
             ' the list.
             updateStatus("置換失敗")
