@@ -32,25 +32,25 @@ Public Class main
             ' 検索ディレクトリのコレクションを格納
             SearchDir.Items.Clear()
             ' The lists are cleared first so that they hold only the saved entries.
-            For Each i In appSettings.getCollection("search_dir")
+            For Each i In appSettings.getCollection(Settings.KEY_SEARCH_DIR)
                 SearchDir.Items.Add(i)
             Next i
 
             ' 検索ファイル名のコレクションを格納
             SearchFile.Items.Clear()
-            For Each i In appSettings.getCollection("search_file")
+            For Each i In appSettings.getCollection(Settings.KEY_SEARCH_FILE)
                 SearchFile.Items.Add(i)
             Next i
 
             ' 検索文字列のコレクションを格納
             TextTarget.Items.Clear()
-            For Each i In appSettings.getCollection("text_target")
+            For Each i In appSettings.getCollection(Settings.KEY_TEXT_TARGET)
                 TextTarget.Items.Add(i)
             Next i
 
             ' 置換文字列のコレクションを格納
             TextReplace.Items.Clear()
-            For Each i In appSettings.getCollection("text_replace")
+            For Each i In appSettings.getCollection(Settings.KEY_TEXT_REPLACE)
                 TextReplace.Items.Add(i)
             Next i
 
@@ -74,10 +74,10 @@ Public Class main
         ' These keys must match the ones main_Load reads, or the saved values never come back into
         ' the lists.
         Try
-            appSettings.addCollection("search_dir", SearchDir.Text)
-            appSettings.addCollection("search_file", SearchFile.Text)
-            appSettings.addCollection("text_target", TextTarget.Text)
-            appSettings.addCollection("text_replace", TextReplace.Text)
+            appSettings.addCollection(Settings.KEY_SEARCH_DIR, SearchDir.Text)
+            appSettings.addCollection(Settings.KEY_SEARCH_FILE, SearchFile.Text)
+            appSettings.addCollection(Settings.KEY_TEXT_TARGET, TextTarget.Text)
+            appSettings.addCollection(Settings.KEY_TEXT_REPLACE, TextReplace.Text)
 
             ' Any failure here is swallowed so that closing the form is never blocked.
             appSettings.Save()
