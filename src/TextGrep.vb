@@ -53,7 +53,7 @@ Public Class TextGrep
 
     End Sub
 
-    Private Function setUniText()
+    Private Sub setUniText()
         Try
             ' Unrecognised codes are decoded as Shift JIS, and saveText's Case Else encodes
             ' them as Shift JIS too, so both directions use the same conversion.
@@ -87,7 +87,7 @@ Public Class TextGrep
             MsgBox(ex.Message, MsgBoxStyle.Critical)
             uni_text = ""
         End Try
-    End Function
+    End Sub
 
     ''' <summary>
     ''' 文字列の確認を行う

@@ -271,7 +271,7 @@ Public Class main
     ''' </summary>
     ''' <param name="mes"></param>
     ''' <remarks></remarks>
-    Private Function updateStatus(ByVal mes As String)
+    Private Sub updateStatus(ByVal mes As String)
         Try
             ' The status bar holds one message at a time.
             StatusBar.Items.Clear()
@@ -279,5 +279,5 @@ Public Class main
         Catch ex As Exception
             Throw ex
         End Try
-    End Function
+    End Sub
 End Class
