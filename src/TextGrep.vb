@@ -19,7 +19,6 @@ Public Class TextGrep
 
         Dim reader As BinaryReader = Nothing
         Dim fs As Stream = Nothing
-        reader = Nothing
 
         Try
             file_path = path
@@ -29,7 +28,6 @@ Public Class TextGrep
             fs = File.Open(path, FileMode.Open, FileAccess.Read)
             reader = New BinaryReader(fs)
 
-            ReDim byte_data(CInt(fs.Length - 1))
             byte_data = reader.ReadBytes(CInt(fs.Length))
 
             ' 文字コード判定
@@ -60,28 +58,20 @@ Public Class TextGrep
             Select Case code
                 Case "SJIS"
                     uni_text = objNonCode.SJIS_To_VbUnicode(byte_data)
-                    Exit Select
                 Case "JIS"
                     uni_text = objNonCode.JIS_To_VbUnicode(byte_data)
-                    Exit Select
                 Case "EUC"
                     uni_text = objNonCode.EUC_To_VbUnicode(byte_data)
-                    Exit Select
                 Case "UNICODE"
                     uni_text = objNonCode.UNICODE_To_VbUnicode(byte_data)
-                    Exit Select
                 Case "UTF7"
                     uni_text = objNonCode.UTF7_To_VbUnicode(byte_data)
-                    Exit Select
                 Case "UTF8"
                     uni_text = objNonCode.UTF8_To_VbUnicode(byte_data)
-                    Exit Select
                 Case "BIN"
                     uni_text = objNonCode.SJIS_To_VbUnicode(byte_data) ' BINは戻せないがどうしよう
-                    Exit Select
                 Case Else
                     uni_text = objNonCode.SJIS_To_VbUnicode(byte_data)
-                    Exit Select
             End Select
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical)
@@ -130,8 +120,6 @@ Public Class TextGrep
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical)
             replaceString = False
-
-        Finally
 
         End Try
 
