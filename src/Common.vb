@@ -4,14 +4,14 @@ Module Common
     Function getFileCollection(path As String, file As String, Optional subdir As Boolean = True) As ReadOnlyCollection(Of String)
         Dim searchCollection As ReadOnlyCollection(Of String) = New ReadOnlyCollection(Of String)(New List(Of String))
         Try
-            Dim sh As FileIO.SearchOption = FileIO.SearchOption.SearchTopLevelOnly
+            Dim searchOption As FileIO.SearchOption = FileIO.SearchOption.SearchTopLevelOnly
             If subdir = True Then
-                sh = FileIO.SearchOption.SearchAllSubDirectories
+                searchOption = FileIO.SearchOption.SearchAllSubDirectories
             End If
 
             ' An empty pattern becomes "*" so every file name matches.
             If file = "" Then file = "*"
-            searchCollection = FileIO.FileSystem.FindInFiles(path, "", False, sh, file)
+            searchCollection = FileIO.FileSystem.FindInFiles(path, "", False, searchOption, file)
         Catch ex As Exception
             MsgBox(ex.Message, vbCritical)
             searchCollection = New ReadOnlyCollection(Of String)(New List(Of String))

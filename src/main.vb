@@ -27,32 +27,32 @@ Public Class main
             ' プロパティの初期化
             appSettings = New Settings
 
-            Dim i As String
+            Dim item As String
 
             ' 検索ディレクトリのコレクションを格納
             SearchDir.Items.Clear()
             ' The lists are cleared first so that they hold only the saved entries.
-            For Each i In appSettings.getCollection(Settings.KEY_SEARCH_DIR)
-                SearchDir.Items.Add(i)
-            Next i
+            For Each item In appSettings.getCollection(Settings.KEY_SEARCH_DIR)
+                SearchDir.Items.Add(item)
+            Next item
 
             ' 検索ファイル名のコレクションを格納
             SearchFile.Items.Clear()
-            For Each i In appSettings.getCollection(Settings.KEY_SEARCH_FILE)
-                SearchFile.Items.Add(i)
-            Next i
+            For Each item In appSettings.getCollection(Settings.KEY_SEARCH_FILE)
+                SearchFile.Items.Add(item)
+            Next item
 
             ' 検索文字列のコレクションを格納
             TextTarget.Items.Clear()
-            For Each i In appSettings.getCollection(Settings.KEY_TEXT_TARGET)
-                TextTarget.Items.Add(i)
-            Next i
+            For Each item In appSettings.getCollection(Settings.KEY_TEXT_TARGET)
+                TextTarget.Items.Add(item)
+            Next item
 
             ' 置換文字列のコレクションを格納
             TextReplace.Items.Clear()
-            For Each i In appSettings.getCollection(Settings.KEY_TEXT_REPLACE)
-                TextReplace.Items.Add(i)
-            Next i
+            For Each item In appSettings.getCollection(Settings.KEY_TEXT_REPLACE)
+                TextReplace.Items.Add(item)
+            Next item
 
         Catch ex As Exception
             ' If settings cannot be loaded, the application does not run; it shows a critical
@@ -176,24 +176,24 @@ Public Class main
 
             FileCollection = Common.getFileCollection(SearchDir.Text, SearchFile.Text, FlgSubdir.Checked)
 
-            Dim tmpText As String
+            Dim filePath As String
 
             ' 指定された拡張子ファイル
-            For Each tmpText In FileCollection
+            For Each filePath In FileCollection
 
-                Dim grep As New TextGrep(tmpText)
+                Dim grep As New TextGrep(filePath)
 
                 ' テキスト検索
                 If grep.grepString(TextTarget.Text) Then
                     ' The encoding name is padded to 7 characters so the " | " separators line up
                     ' in the fixed-width result font, e.g. "UTF8" becomes "UTF8   | path". Longer
                     ' names are not cut and push that line out of alignment.
-                    Result.Items.Add(grep.getCode().PadRight(7, " ") + " | " + tmpText)
+                    Result.Items.Add(grep.getCode().PadRight(7, " ") + " | " + filePath)
                 End If
 
                 grep = Nothing
 
-            Next tmpText
+            Next filePath
 
             updateStatus("検索完了")
 
@@ -218,7 +218,7 @@ Public Class main
     ByVal e As System.EventArgs) Handles ExecReplace.Click
 
         Dim FileCollection As ReadOnlyCollection(Of String)
-        Dim tmp As TextGrep
+        Dim grep As TextGrep
 
         Try
 
@@ -238,18 +238,18 @@ Public Class main
             ' replace acts on whatever matches now.
             FileCollection = Common.getFileCollection(SearchDir.Text, SearchFile.Text, FlgSubdir.Checked)
 
-            Dim tmpText As String
+            Dim filePath As String
             ' 指定された拡張子ファイル
-            For Each tmpText In FileCollection
-                tmp = New TextGrep(tmpText)
+            For Each filePath In FileCollection
+                grep = New TextGrep(filePath)
 
                 ' テキスト置換
-                If tmp.replaceString(TextTarget.Text, TextReplace.Text) Then
-                    Result.Items.Add("置換済 | " + tmp.getCode().PadRight(7, " ") + " | " + tmpText)
+                If grep.replaceString(TextTarget.Text, TextReplace.Text) Then
+                    Result.Items.Add("置換済 | " + grep.getCode().PadRight(7, " ") + " | " + filePath)
                 End If
 
-                tmp = Nothing
-            Next tmpText
+                grep = Nothing
+            Next filePath
 
             MsgBox("置換完了", MsgBoxStyle.Information)
             updateStatus("置換完了")
@@ -261,7 +261,7 @@ Public Class main
             updateStatus("置換失敗")
         Finally
             FileCollection = Nothing
-            tmp = Nothing
+            grep = Nothing
         End Try
 
     End Sub
@@ -269,13 +269,13 @@ Public Class main
     ''' <summary>
     ''' ステータスバーのステータスを更新する
     ''' </summary>
-    ''' <param name="mes"></param>
+    ''' <param name="message"></param>
     ''' <remarks></remarks>
-    Private Sub updateStatus(ByVal mes As String)
+    Private Sub updateStatus(ByVal message As String)
         Try
             ' The status bar holds one message at a time.
             StatusBar.Items.Clear()
-            StatusBar.Items.Add(mes)
+            StatusBar.Items.Add(message)
         Catch ex As Exception
             Throw ex
         End Try
